@@ -41,7 +41,7 @@ Friend Class frmPower
     End Sub
 
     Private Sub ShowUsers()
-        Dim Users As UsersInfoCollection = User.User.Create.getUsers.byAdm(False)
+        Dim Users As UsersInfoCollection = User.User.Create.getUsers.get_byAdm(False)
 
         dg1.DataSource = Users
     End Sub
@@ -68,7 +68,7 @@ Friend Class frmPower
             Dim dataPowers As DataPowerInfoCollection = bDataPower.getDataPowerInfoCollection(cDataPowerType).byUserName(cUserName)
             Dim cCode As String
 
-            For Each node As TreeNode In TV.getNodes.byEnd(True)
+            For Each node As TreeNode In TV.getNodes.get_byEnd(True)
                 cCode = getCode(node.Text)
                 node.Checked = dataPowers.Exist_byCode(cCode)
             Next
@@ -100,7 +100,7 @@ Friend Class frmPower
 
             ' This walks the same node set that ShowPower loads, so saved codes match what is
             ' shown.
-            For Each node As TreeNode In TV.getNodes.byEnd(True)
+            For Each node As TreeNode In TV.getNodes.get_byEnd(True)
                 If node.Checked Then
                     Dim cCode As String = getCode(node.Text)
 
