@@ -40,7 +40,10 @@ Public Class DataBase
             End Using
             Return table
         Finally
-            If bOwn Then cmd.Connection.Dispose()
+            If bOwn Then
+                cmd.Connection.Dispose()
+                cmd.Dispose()
+            End If
         End Try
     End Function
 End Class

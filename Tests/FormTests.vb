@@ -35,6 +35,10 @@ Public Class FormTests
         Grant(DataPowerType.A01_职员档案, P & "u", P & "old")
         Using form As frmPower = OpenForUser()
             Node(form, P & "0101a").Checked = True
+            ' Entering the same user's row again keeps the unsaved ticks.
+            Dim cell As DataGridViewCell = form.dg1.CurrentCell
+            form.dg1.CurrentCell = Nothing
+            form.dg1.CurrentCell = cell
             Click(form.TS, form.TbtnSave)
         End Using
         Assert.Equal({P & "0101a"}, Mine(Power.Create.getPerson(P & "u").Select(Function(m) m.A01_cPsnCode)))

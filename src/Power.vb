@@ -14,8 +14,9 @@ Public Class Power
     ''' </summary>
     Public Sub Setting()
         ' ShowDialog blocks the caller until frmMenu is closed.
-        Dim form As New frmMenu
-        form.ShowDialog()
+        Using form As New frmMenu
+            form.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

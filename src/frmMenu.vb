@@ -9,8 +9,9 @@ Partial Class frmMenu
         ' Keyed by the node text, since designer node names repeat; renaming a node's text changes
         ' the lookup.
         Dim strType As String = DataPowerType.getDataPowerType(e.Node.Text)
-        Dim frmDataPower As New frmPower(strType)
-        frmDataPower.ShowDialog()
+        Using frmDataPower As New frmPower(strType)
+            frmDataPower.ShowDialog()
+        End Using
     End Sub
 
     Private Sub frmMenu_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

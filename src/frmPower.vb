@@ -122,6 +122,8 @@ Friend Class frmPower
             If Tran IsNot Nothing Then Tran.Rollback()
         Finally
             DataBase.Conn.Close()
+            If Tran IsNot Nothing Then Tran.Dispose()
+            cmdInsert.Dispose()
             Me.Cursor = Cursors.Default
         End Try
     End Sub
@@ -147,9 +149,10 @@ Friend Class frmPower
     End Sub
 
     Private Sub dg1_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dg1.CellEnter
-        Dim oldUser As UsersInfo
+        Static oldUser As UsersInfo
         Dim newUser As UsersInfo = dg1.CurrentRow.DataBoundItem
         If CObj(oldUser) Is CObj(newUser) Then Exit Sub
+        oldUser = newUser
 
         ShowPower(newUser.A01_cName)
     End Sub
