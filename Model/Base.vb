@@ -29,7 +29,7 @@ Namespace Base.CustomerVendor
     Public Class InfoCollection
         Inherits Collection(Of Info)
 
-        Public Function ge_byDWCCode(ByVal cDWCCode As String) As InfoCollection
+        Public Function get_byDWCCode(ByVal cDWCCode As String) As InfoCollection
             Dim result As New InfoCollection
             For Each m As Info In Me
                 If m.A06_cDWCCode = cDWCCode Then result.Add(m)

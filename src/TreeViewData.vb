@@ -84,7 +84,7 @@ Friend Class TreeViewData
     End Function
     ''' <summary>
     ''' Same shape as the staff tree, using customer categories and customers grouped by
-    ''' ge_byDWCCode.
+    ''' get_byDWCCode.
     ''' </summary>
     Private Function get_by客户档案() As TreeView
         Dim tree As New Control.MyTreeView
@@ -105,7 +105,7 @@ Friend Class TreeViewData
         For Each node As TreeNode In tree.getNodes().get_byEnd(True)
             cCode = Common.Functions.getCode(node.Text)
             codeNameCollection = New CodeNameCollection
-            For Each m As CustomerVendor.Info In customerVendorInfoCollection.ge_byDWCCode(cCode)
+            For Each m As CustomerVendor.Info In customerVendorInfoCollection.get_byDWCCode(cCode)
                 Dim codeName As New CodeName
                 codeName.cCode = m.A03_cDWCode
                 codeName.cName = m.A04_cDWName
@@ -138,7 +138,7 @@ Friend Class TreeViewData
         For Each node As TreeNode In tree.getNodes().get_byEnd(True)
             cCode = Common.Functions.getCode(node.Text)
             codeNameCollection = New CodeNameCollection
-            For Each m As CustomerVendor.Info In CustomerVendorInfoCollection.ge_byDWCCode(cCode)
+            For Each m As CustomerVendor.Info In CustomerVendorInfoCollection.get_byDWCCode(cCode)
                 Dim codeName As New CodeName
                 codeName.cCode = m.A03_cDWCode
                 codeName.cName = m.A04_cDWName
