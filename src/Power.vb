@@ -93,13 +93,12 @@ Public Class Power
                 Return infoCollection
             End If
             Dim b As New BLL.Other.DataPower
-            ' Despite its name, this variable holds the vendor-record grants of type A03.
-            Dim infoCollection_Customer As Model.Other.DataPowerInfoCollection = b.getDataPowerInfoCollection(Model.Constant.DataPowerType.A03_供应商档案).byUserName(cUserName)
+            Dim infoCollection_Vendor As Model.Other.DataPowerInfoCollection = b.getDataPowerInfoCollection(Model.Constant.DataPowerType.A03_供应商档案).byUserName(cUserName)
             Dim infoCollection_GradeBase As Model.Other.DataPowerInfoCollection = b.getDataPowerInfoCollection(Model.Constant.DataPowerType.A10_供应商分类).byUserName(cUserName)
             Dim infoCollection_CanOperator As New Model.Base.CustomerVendor.InfoCollection
             For Each m As Model.Base.CustomerVendor.Info In infoCollection
                 Dim cGradeBaseCode As String = m.A06_cDWCCode
-                If infoCollection_Customer.Exist_byCode(m.A03_cDWCode) Or infoCollection_GradeBase.Exist_byCode(cGradeBaseCode) Then
+                If infoCollection_Vendor.Exist_byCode(m.A03_cDWCode) Or infoCollection_GradeBase.Exist_byCode(cGradeBaseCode) Then
                     infoCollection_CanOperator.Add(m)
                 End If
             Next

@@ -125,10 +125,10 @@ Friend Class TreeViewData
         Dim b供应商 As New BLL.Base.CustomerVendor
         Dim gradeInfoCollection As Control.MyTreeView.GradeInfoCollection
         Dim infoCollection As GradeBase.InfoCollection
-        Dim CustomerVendorInfoCollection As CustomerVendor.InfoCollection
+        Dim customerVendorInfoCollection As CustomerVendor.InfoCollection
 
         infoCollection = b.getInfoCollection(GradeBaseType.A03_供应商分类)
-        CustomerVendorInfoCollection = b供应商.getVendors()
+        customerVendorInfoCollection = b供应商.getVendors()
 
         gradeInfoCollection = ConvertData.Control.GradeInfo.toGradeInfos(infoCollection)
         tree.FillGradeInfo(gradeInfoCollection, True)
@@ -138,7 +138,7 @@ Friend Class TreeViewData
         For Each node As TreeNode In tree.getNodes().get_byEnd(True)
             cCode = Common.Functions.getCode(node.Text)
             codeNameCollection = New CodeNameCollection
-            For Each m As CustomerVendor.Info In CustomerVendorInfoCollection.get_byDWCCode(cCode)
+            For Each m As CustomerVendor.Info In customerVendorInfoCollection.get_byDWCCode(cCode)
                 Dim codeName As New CodeName
                 codeName.cCode = m.A03_cDWCode
                 codeName.cName = m.A04_cDWName
@@ -157,10 +157,10 @@ Friend Class TreeViewData
         Dim b存货 As New BLL.Base.Inventory
         Dim gradeInfoCollection As Control.MyTreeView.GradeInfoCollection
         Dim infoCollection As GradeBase.InfoCollection
-        Dim inventorInfoCollection As Inventory.InventoryInfoCollection
+        Dim inventoryInfoCollection As Inventory.InventoryInfoCollection
 
         infoCollection = b.getInfoCollection(GradeBaseType.A07_存货分类)
-        inventorInfoCollection = b存货.getInventoryInfoCollection()
+        inventoryInfoCollection = b存货.getInventoryInfoCollection()
 
         gradeInfoCollection = ConvertData.Control.GradeInfo.toGradeInfos(infoCollection)
         tree.FillGradeInfo(gradeInfoCollection, True)
@@ -170,7 +170,7 @@ Friend Class TreeViewData
         For Each node As TreeNode In tree.getNodes().get_byEnd(True)
             cCode = Common.Functions.getCode(node.Text)
             codeNameCollection = New CodeNameCollection
-            For Each m As Inventory.InventoryInfo In inventorInfoCollection.get_byInvCCode(cCode)
+            For Each m As Inventory.InventoryInfo In inventoryInfoCollection.get_byInvCCode(cCode)
                 Dim codeName As New CodeName
                 codeName.cCode = m.A01_cInvCode
                 codeName.cName = m.A03_cInvName
