@@ -37,10 +37,9 @@ Public Class Power
             Dim infoCollection_Dep As Model.Other.DataPowerInfoCollection = b.getDataPowerInfoCollection(Model.Constant.DataPowerType.A08_部门档案).byUserName(cUserName)
             Dim infoCollection_CanOperator As New Model.Base.Person.InfoCollection
             For Each m As Model.Base.Person.Info In infoCollection
-                Dim cDeptCode As String = m.A03_cDepCode
                 ' A grant on the person's code or on the person's department code is enough. A
                 ' user with neither grant receives an empty collection.
-                If infoCollection_Person.Exist_byCode(m.A01_cPsnCode) Or infoCollection_Dep.Exist_byCode(cDeptCode) Then
+                If infoCollection_Person.Exist_byCode(m.A01_cPsnCode) Or infoCollection_Dep.Exist_byCode(m.A03_cDepCode) Then
                     infoCollection_CanOperator.Add(m)
                 End If
             Next
@@ -68,10 +67,9 @@ Public Class Power
             Dim infoCollection_GradeBase As Model.Other.DataPowerInfoCollection = b.getDataPowerInfoCollection(Model.Constant.DataPowerType.A09_客户分类).byUserName(cUserName)
             Dim infoCollection_CanOperator As New Model.Base.CustomerVendor.InfoCollection
             For Each m As Model.Base.CustomerVendor.Info In infoCollection
-                Dim cGradeBaseCode As String = m.A06_cDWCCode
                 ' A customer passes when its own code or its category code A06_cDWCCode has been
                 ' granted.
-                If infoCollection_Customer.Exist_byCode(m.A03_cDWCode) Or infoCollection_GradeBase.Exist_byCode(cGradeBaseCode) Then
+                If infoCollection_Customer.Exist_byCode(m.A03_cDWCode) Or infoCollection_GradeBase.Exist_byCode(m.A06_cDWCCode) Then
                     infoCollection_CanOperator.Add(m)
                 End If
             Next
@@ -97,8 +95,7 @@ Public Class Power
             Dim infoCollection_GradeBase As Model.Other.DataPowerInfoCollection = b.getDataPowerInfoCollection(Model.Constant.DataPowerType.A10_供应商分类).byUserName(cUserName)
             Dim infoCollection_CanOperator As New Model.Base.CustomerVendor.InfoCollection
             For Each m As Model.Base.CustomerVendor.Info In infoCollection
-                Dim cGradeBaseCode As String = m.A06_cDWCCode
-                If infoCollection_Vendor.Exist_byCode(m.A03_cDWCode) Or infoCollection_GradeBase.Exist_byCode(cGradeBaseCode) Then
+                If infoCollection_Vendor.Exist_byCode(m.A03_cDWCode) Or infoCollection_GradeBase.Exist_byCode(m.A06_cDWCCode) Then
                     infoCollection_CanOperator.Add(m)
                 End If
             Next
@@ -125,10 +122,9 @@ Public Class Power
             Dim infoCollection_GradeBase As Model.Other.DataPowerInfoCollection = b.getDataPowerInfoCollection(Model.Constant.DataPowerType.A11_存货分类).byUserName(cUserName)
             Dim infoCollection_CanOperator As New Model.Base.Inventory.InventoryInfoCollection
             For Each m As Model.Base.Inventory.InventoryInfo In infoCollection
-                Dim cGradeBaseCode As String = m.A05_cInvCCode
                 ' An item passes when its own code or its category code A05_cInvCCode has been
                 ' granted.
-                If infoCollection_Inventory.Exist_byCode(m.A01_cInvCode) Or infoCollection_GradeBase.Exist_byCode(cGradeBaseCode) Then
+                If infoCollection_Inventory.Exist_byCode(m.A01_cInvCode) Or infoCollection_GradeBase.Exist_byCode(m.A05_cInvCCode) Then
                     infoCollection_CanOperator.Add(m)
                 End If
             Next

@@ -6,7 +6,6 @@ Imports Model.Other
 Imports Model.Constant
 Imports Common
 Imports Control
-Imports ConvertData.OtherData
 
 Friend Class frmPower
     Private _cDataPowerType As String
@@ -41,9 +40,7 @@ Friend Class frmPower
     End Sub
 
     Private Sub ShowUsers()
-        Dim Users As UsersInfoCollection = User.User.Create.getUsers.get_byAdm(False)
-
-        dg1.DataSource = Users
+        dg1.DataSource = User.User.Create.getUsers.get_byAdm(False)
     End Sub
 
     Private Sub frmPower_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -129,9 +126,7 @@ Friend Class frmPower
     End Sub
 
     Private Sub TS_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles TS.ItemClicked
-        Dim iName As String = e.ClickedItem.Name
-
-        Select Case iName
+        Select Case e.ClickedItem.Name
             Case TbtnSave.Name
                 ' With no user row selected, nothing is saved.
                 If dg1.CurrentRow Is Nothing Then Exit Sub
@@ -151,7 +146,7 @@ Friend Class frmPower
     Private Sub dg1_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dg1.CellEnter
         Static oldUser As UsersInfo
         Dim newUser As UsersInfo = dg1.CurrentRow.DataBoundItem
-        If CObj(oldUser) Is CObj(newUser) Then Exit Sub
+        If oldUser Is newUser Then Exit Sub
         oldUser = newUser
 
         ShowPower(newUser.A01_cName)
